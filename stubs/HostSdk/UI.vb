@@ -59,6 +59,8 @@ Namespace Laserfiche.UI.EditPanel
                 Return Context.PropertyDescriptor.GetValue(Context.Instance)
             End Get
             Set(ByVal value As Object)
+                ' Until the host binds the control, there is no setting to write.
+                If Context Is Nothing Then Return
                 Dim oldValue As Object = Me.Value
                 Context.PropertyDescriptor.SetValue(Context.Instance, value)
                 OnValueChanged(New Laserfiche.ComponentModel.PropertyValueChangedEventArgs(oldValue, value))
