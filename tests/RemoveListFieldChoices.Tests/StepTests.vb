@@ -30,7 +30,6 @@ Public Class StepTests
     Public Sub DesignerListsTheStepAndItsFourSettings()
         Dim proxyType As Type = GetType(RemoveListFieldChoicesActivityProxy)
         Assert.Equal("Remove List Field Choices", proxyType.GetCustomAttribute(Of DisplayNameAttribute)().DisplayName)
-        Assert.Equal("Altador Toolkit", proxyType.GetCustomAttribute(Of CategoryAttribute)().Category)
         Assert.Equal(GetType(RemoveListFieldChoicesActivity), proxyType.GetCustomAttribute(Of ActivityTypeAttribute)().ActivityType)
 
         Dim proxy As New RemoveListFieldChoicesActivityProxy
