@@ -70,15 +70,14 @@ End Namespace
 Namespace Laserfiche.Custom.Activities.Design
 
     Public Class CustomProfileActivityProxy
-        Implements INotifyPropertyChanged
-
-        Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
 
         <Browsable(False)>
         Public Property ConnectionProfile As ConnectionProfile
 
+        ''' <summary>
+        ''' The designer marks the workflow as changed here; nothing in this stand-in listens.
+        ''' </summary>
         Protected Sub OnPropertyChanged(ByVal propertyName As String, ByVal oldValue As Object, ByVal newValue As Object)
-            RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
         End Sub
 
         ''' <summary>

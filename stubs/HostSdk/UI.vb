@@ -7,14 +7,6 @@ Imports System.Windows.Forms
 Namespace Laserfiche.ComponentModel
     Public Class PropertyValueChangedEventArgs
         Inherits EventArgs
-
-        Public ReadOnly OldValue As Object
-        Public ReadOnly NewValue As Object
-
-        Public Sub New(ByVal oldValue As Object, ByVal newValue As Object)
-            Me.OldValue = oldValue
-            Me.NewValue = newValue
-        End Sub
     End Class
 End Namespace
 
@@ -61,9 +53,8 @@ Namespace Laserfiche.UI.EditPanel
             Set(ByVal value As Object)
                 ' Until the host binds the control, there is no setting to write.
                 If Context Is Nothing Then Return
-                Dim oldValue As Object = Me.Value
                 Context.PropertyDescriptor.SetValue(Context.Instance, value)
-                OnValueChanged(New Laserfiche.ComponentModel.PropertyValueChangedEventArgs(oldValue, value))
+                OnValueChanged(New Laserfiche.ComponentModel.PropertyValueChangedEventArgs())
             End Set
         End Property
 
