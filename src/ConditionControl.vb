@@ -57,7 +57,8 @@ Public Class ConditionControl
 
         With uiValueTextbox
 
-            .Value = IIf(String.IsNullOrEmpty(uiValueLabel.Text), "<empty>", uiValueLabel.Text)
+            ' The "<empty>" placeholder stands for no value, so the textbox starts blank.
+            .Value = IIf(uiValueLabel.Text = "<empty>", String.Empty, uiValueLabel.Text)
             .Left = uiValueLabel.Left
             ' The textbox spans from the value label to the control's right edge, e.g. 318 - 75 =
             ' 243.

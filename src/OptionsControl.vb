@@ -99,6 +99,7 @@ Partial Public Class OptionsControl
 
             Updating = False
         Catch ex As Exception
+            Updating = False
             LfMessageBox.Show(ex.Message, "Error", LfMessageBoxConfiguration.Error)
         End Try
     End Sub

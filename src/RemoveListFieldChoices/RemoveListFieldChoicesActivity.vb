@@ -82,8 +82,12 @@ Public Class RemoveListFieldChoicesActivity
 
                 listField = db.GetTemplateFieldByName(listOptions.TemplateField)
 
-                ' AllItems mode ignores the conditions and clears the whole list in one call.
+                ' AllItems mode ignores the conditions and clears the whole list in one call; every
+                ' entry counts as removed.
                 If listOptions.Mode = Global.RemoveListFieldChoices.ActivityProperties.DeletePagesMode.AllItems Then
+                    For i As Integer = 1 To listField.Count
+                        itemsToRemove.Add(listField(i))
+                    Next
                     listField.ClearDropDownList()
                     listField.Update()
                 Else

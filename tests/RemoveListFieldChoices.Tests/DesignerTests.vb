@@ -137,6 +137,7 @@ Public Class DesignerTests
 
             Raise(row.uiValueLabel, "OnClick", EventArgs.Empty)
             Assert.True(row.uiValueTextbox.Visible)
+            Assert.Equal("", row.uiValueTextbox.Text)
             row.uiValueTextbox.Text = "Sales"
             Raise(row.uiValueTextbox, "OnLeave", EventArgs.Empty)
             Assert.False(row.uiValueTextbox.Visible)
