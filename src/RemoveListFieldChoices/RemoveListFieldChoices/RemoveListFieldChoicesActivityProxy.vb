@@ -245,11 +245,11 @@ Public Class RemoveListFieldChoicesActivityProxy
 
         ' The settings are deserialized into the options type, so an unconfigured field or an
         ' unconfigured condition set is reported at design time, before the workflow runs.
-        Dim chechStringWizOptionsIsValid As ActivityProperties = ObjectSerializer.Deserialize(Of ActivityProperties)(ActivityProperties)
-        If chechStringWizOptionsIsValid.Validated = False Then
+        Dim listOptions As ActivityProperties = ObjectSerializer.Deserialize(Of ActivityProperties)(ActivityProperties)
+        If listOptions.Validated = False Then
             collection.AddError("The list field must be selected and the selected values must be configured.")
         End If
-        chechStringWizOptionsIsValid = Nothing
+        listOptions = Nothing
 
     End Sub
 
