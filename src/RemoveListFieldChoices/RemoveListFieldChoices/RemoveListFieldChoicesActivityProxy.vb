@@ -208,10 +208,10 @@ Public Class RemoveListFieldChoicesActivityProxy
     Protected Overrides Sub WriteProperties(ByVal writer As System.Xml.XmlWriter)
 
         MyBase.WriteProperties(writer)
-        Laserfiche.Workflow.ComponentModel.PropertySerializer.Serialize(Of Object)(ActivityProperties, writer, ActivityPropertiesPropertyName)
-        Laserfiche.Workflow.ComponentModel.PropertySerializer.Serialize(Of Boolean)(Success, writer, SuccessPropertyName)
-        Laserfiche.Workflow.ComponentModel.PropertySerializer.Serialize(Of String)(ReturnMessage, writer, ReturnMessagePropertyName)
-        Laserfiche.Workflow.ComponentModel.PropertySerializer.Serialize(Of Object)(LicenseDialog, writer, LicenseDialogPropertyName)
+        PropertySerializer.Serialize(Of Object)(ActivityProperties, writer, ActivityPropertiesPropertyName)
+        PropertySerializer.Serialize(Of Boolean)(Success, writer, SuccessPropertyName)
+        PropertySerializer.Serialize(Of String)(ReturnMessage, writer, ReturnMessagePropertyName)
+        PropertySerializer.Serialize(Of Object)(LicenseDialog, writer, LicenseDialogPropertyName)
 
     End Sub
 
