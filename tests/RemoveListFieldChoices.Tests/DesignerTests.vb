@@ -2,7 +2,7 @@ Imports Laserfiche.Connection
 Imports RemoveListFieldChoices.RemoveListFieldChoices.RemoveListFieldChoices
 
 ''' <summary>
-''' The designer's property pane and dialogs, bound to a proxy as the host binds them: jobs J5 to J9.
+''' The designer's property pane and dialogs, bound to a proxy as the host binds them.
 ''' </summary>
 Public Class DesignerTests
 

@@ -12,7 +12,7 @@ Imports RemoveListFieldChoices.RemoveListFieldChoices
 Imports RemoveListFieldChoices.RemoveListFieldChoices.RemoveListFieldChoices
 
 ''' <summary>
-''' The step as the designer and the server handle it: jobs J1 to J4 and J10 to J12.
+''' The step as the designer and the server handle it.
 ''' </summary>
 Public Class StepTests
 
